@@ -468,4 +468,10 @@ GoToExit:
         End If
     End Sub
 
+    Protected Sub grdResults_PreRender(sender As Object, e As EventArgs) Handles grdResults.PreRender
+        ' The pager rows stand above and below the rows, so they go in the header and the footer.
+        If grdResults.TopPagerRow IsNot Nothing Then grdResults.TopPagerRow.TableSection = TableRowSection.TableHeader
+        If grdResults.BottomPagerRow IsNot Nothing Then grdResults.BottomPagerRow.TableSection = TableRowSection.TableFooter
+    End Sub
+
 End Class

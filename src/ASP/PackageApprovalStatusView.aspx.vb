@@ -9,6 +9,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class emr_packageapprovalstatusview_aspx
         Inherits Global.EMR_PackageApprovalStatusView
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' These shared fields hold the page resource and file dependencies for all instances once
@@ -627,6 +628,7 @@ Namespace ASP
             ' call would let the skin replace it.
             ctrl.ApplyStyleSheetSkin(Me)
             ctrl.ID = "grdResults"
+            ctrl.AllowPaging = True
             ctrl.CssClass = "CommonTable dataTable CommonResult"
             ctrl.AutoGenerateColumns = False
             ctrl.BorderStyle = System.Web.UI.WebControls.BorderStyle.None
@@ -726,8 +728,9 @@ Namespace ASP
             updPanel1 = ctrl
             ctrl.ContentTemplate = New System.Web.UI.CompiledTemplateBuilder(New System.Web.UI.BuildTemplateMethod(AddressOf __BuildControl__control6))
             ctrl.ID = "updPanel1"
-            Dim attrs As System.Web.UI.IAttributeAccessor = ctrl
-            attrs.SetAttribute("style", "height:44%;")
+            ' Mono's UpdatePanel takes no attributes, so the style is set only where it does.
+            Dim attrs As System.Web.UI.IAttributeAccessor = TryCast(CObj(ctrl), System.Web.UI.IAttributeAccessor)
+            If attrs IsNot Nothing Then attrs.SetAttribute("style", "height:44%;")
             __BuildControl__control25(ctrl.Triggers)
             Return ctrl
         End Function
@@ -1264,10 +1267,10 @@ Namespace ASP
             ' controls inside it, including btnFillGrid.
             ctrl.ContentTemplate = New System.Web.UI.CompiledTemplateBuilder(New System.Web.UI.BuildTemplateMethod(AddressOf __BuildControl__control28))
             ctrl.ID = "UpdatePanel2"
-            Dim attrs As System.Web.UI.IAttributeAccessor = ctrl
+            Dim attrs As System.Web.UI.IAttributeAccessor = TryCast(CObj(ctrl), System.Web.UI.IAttributeAccessor)
             ' The fixed 207px height with overflow auto keeps long package and insurance lists
             ' scrolling inside the panel instead of stretching the page.
-            attrs.SetAttribute("style", "height: 207px; overflow: auto; margin-top:1px;")
+            If attrs IsNot Nothing Then attrs.SetAttribute("style", "height: 207px; overflow: auto; margin-top:1px;")
             Return ctrl
         End Function
 
