@@ -12,6 +12,8 @@ WEB_PORT="${WEB_PORT:-8080}"
 FASTCGI_PORT="${FASTCGI_PORT:-9000}"
 PG_PORT=5433
 PG_BIN="$(ls -d /usr/lib/postgresql/*/bin 2>/dev/null | sort -V | tail -1)"
+# The database's folder, where the postgres user can reach it wherever this checkout is.
+PG_DATA="/var/lib/postgresql/emr-$(echo "$ROOT" | md5sum | cut -c1-8)"
 export MONO_IOMAP=all
 
 install_missing() {
@@ -34,13 +36,12 @@ build() {
 }
 
 start_db() {
-    mkdir -p "$RUN"
-    if [ ! -d "$RUN/pgdata" ]; then
-        install -d -o postgres "$RUN/pgdata"
-        su postgres -c "'$PG_BIN/initdb' -D '$RUN/pgdata' -U postgres --auth=trust" >/dev/null
+    if [ ! -d "$PG_DATA" ]; then
+        install -d -o postgres "$PG_DATA"
+        su postgres -c "'$PG_BIN/initdb' -D '$PG_DATA' -U postgres --auth=trust" >/dev/null
         local fresh=1
     fi
-    su postgres -c "'$PG_BIN/pg_ctl' -D '$RUN/pgdata' -l '$RUN/pgdata/server.log' -w \
+    su postgres -c "'$PG_BIN/pg_ctl' -D '$PG_DATA' -l '$PG_DATA/server.log' -w \
         -o \"-p $PG_PORT -k /tmp -c listen_addresses=127.0.0.1\" start" >/dev/null
     if [ -n "$fresh" ]; then
         psql -h 127.0.0.1 -p $PG_PORT -U postgres -q -c "CREATE ROLE emr LOGIN" -c "CREATE DATABASE emr OWNER emr"
@@ -49,6 +50,7 @@ start_db() {
 }
 
 start_host() {
+    mkdir -p "$RUN"
     fastcgi-mono-server4 /applications=/:"$SRC" /socket=tcp:127.0.0.1:$FASTCGI_PORT \
         /logfile="$RUN/fastcgi.log" >"$RUN/fastcgi.out" 2>&1 &
     echo $! >"$RUN/fastcgi.pid"
@@ -86,7 +88,7 @@ stop() {
     [ -f "$RUN/nginx.pid" ] && nginx -c "$RUN/nginx.conf" -p "$RUN" -s stop 2>/dev/null || true
     [ -f "$RUN/fastcgi.pid" ] && kill "$(cat "$RUN/fastcgi.pid")" 2>/dev/null || true
     rm -f "$RUN/fastcgi.pid"
-    [ -f "$RUN/pgdata/postmaster.pid" ] && su postgres -c "'$PG_BIN/pg_ctl' -D '$RUN/pgdata' -m fast stop" >/dev/null || true
+    [ -f "$PG_DATA/postmaster.pid" ] && su postgres -c "'$PG_BIN/pg_ctl' -D '$PG_DATA' -m fast stop" >/dev/null || true
 }
 
 case "$1" in
@@ -100,7 +102,7 @@ case "$1" in
         stop
         install_missing; build; start_db; start_host
         trap stop EXIT
-        EMR_URL="http://127.0.0.1:$WEB_PORT" EMR_DB="Host=127.0.0.1;Port=$PG_PORT;Database=emr;Username=emr" \
+        EMR_URL="http://127.0.0.1:$WEB_PORT" EMR_DB="Host=127.0.0.1;Port=$PG_PORT;Database=emr;Username=emr" EMR_LOG="$SRC/App_Data/Logs/ErrorLog.txt" \
             dotnet test "$ROOT/tests/PageTests.vbproj" -nologo
         ;;
     stop)
