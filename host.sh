@@ -21,8 +21,9 @@ install_missing() {
     command -v mono >/dev/null || missing="$missing mono-complete"
     command -v fastcgi-mono-server4 >/dev/null || missing="$missing mono-fastcgi-server4"
     command -v nginx >/dev/null || missing="$missing nginx-light"
-    [ -n "$PG_BIN" ] || missing="$missing postgresql"
+    [ -x "$PG_BIN/initdb" ] || missing="$missing postgresql"
     command -v x86_64-w64-mingw32-windres >/dev/null || missing="$missing binutils-mingw-w64-x86-64"
+    command -v curl >/dev/null || missing="$missing curl"
     if [ -n "$missing" ]; then
         apt-get update -q
         DEBIAN_FRONTEND=noninteractive apt-get install -y -q $missing
