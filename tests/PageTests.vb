@@ -65,15 +65,15 @@ Public Class PageTests
     <Fact>
     Public Sub SearchByPartOfNameInPackageModeFindsBilledPatients()
         Dim data As New TestData(5)
-        Dim billed = data.Patient(1, "Lakshmi Narayan")
+        Dim billed = data.Patient(1, "Lakshmi D'Souza")
         data.PackageBill(1, billed, 1)
         data.PackageBill(2, data.Patient(2, "Gopal"), 1)
-        data.InsuranceRequest(data.Patient(3, "Lakshmi Insured"), 1)
+        data.InsuranceRequest(data.Patient(3, "Lakshmi D'Souza Insured"), 1)
         Dim page As New PageClient()
         page.Open(data.DoCode)
 
         page.SetInsuranceMode(False)
-        page.Fields("txtPatientName") = "lakshmi"
+        page.Fields("txtPatientName") = "d'sou"
         page.Search()
 
         Assert.Equal({billed}, page.GridPatients())

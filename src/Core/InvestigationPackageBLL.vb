@@ -14,11 +14,16 @@ Namespace Cylaza.Mediware.CAS.Core
             "AND (@p1 = '' OR p.pt_no = @p1 OR p.patient_name ILIKE '%' || @p1 || '%') ORDER BY p.patient_name, p.pt_no"
 
         Public Function LoadInsurancePatients(ByVal sDoCode As String, ByVal sSearchText As String, ByVal dtFrom As Date, ByVal dtTo As Date) As DataTable
-            Return GetTable(String.Format(PatientsSql, "insurance_request", "ins_date"), sDoCode, sSearchText, dtFrom, UpperBound(dtTo))
+            Return LoadPatientsOf("insurance_request", "ins_date", sDoCode, sSearchText, dtFrom, dtTo)
         End Function
 
         Public Function LoadPatients(ByVal sDoCode As String, ByVal sSearchText As String, ByVal dtFrom As Date, ByVal dtTo As Date) As DataTable
-            Return GetTable(String.Format(PatientsSql, "bill_package", "billdate"), sDoCode, sSearchText, dtFrom, UpperBound(dtTo))
+            Return LoadPatientsOf("bill_package", "billdate", sDoCode, sSearchText, dtFrom, dtTo)
+        End Function
+
+        ' The page hands in the search text with each quote doubled, as in an SQL text literal.
+        Private Function LoadPatientsOf(ByVal sTable As String, ByVal sDateColumn As String, ByVal sDoCode As String, ByVal sSearchText As String, ByVal dtFrom As Date, ByVal dtTo As Date) As DataTable
+            Return GetTable(String.Format(PatientsSql, sTable, sDateColumn), sDoCode, sSearchText.Replace("''", "'"), dtFrom, UpperBound(dtTo))
         End Function
 
         Public Function LoadBilledPackgOfPatient(ByVal sPtNo As String, ByVal sDoCode As String, ByVal dtFrom As Date, ByVal dtTo As Date) As DataTable
