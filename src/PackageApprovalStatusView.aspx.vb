@@ -90,7 +90,7 @@ Partial Class EMR_PackageApprovalStatusView
                 txtPatientID.Value = PatBLL.PatientNumberConvert(txtPatientID.Value.Trim)
                 RunScript("$('#txtPatientID').val('" & Web.HttpUtility.JavaScriptStringEncode(txtPatientID.Value) & "');")
             End If
-            txtPatientName.Value = txtPatientName.Value.Replace("'", "''")
+            Dim strPatientName As String = txtPatientName.Value.Replace("'", "''")
 
             If chkDate.Checked = True Then
                 If txtDateFrom.Value <> "" Then
@@ -118,8 +118,8 @@ Partial Class EMR_PackageApprovalStatusView
             If txtPatientID.Value <> "" Then
                 strSearchText = txtPatientID.Value
             End If
-            If txtPatientName.Value <> "" Then
-                strSearchText = txtPatientName.Value
+            If strPatientName <> "" Then
+                strSearchText = strPatientName
             End If
             If ChkPackageInsurSearch.Checked = True Then
                 dtPatients = InvestBLL.LoadInsurancePatients(Request("DoCode").ToString().Trim(), strSearchText, fromDate, toDate)

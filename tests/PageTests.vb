@@ -77,6 +77,9 @@ Public Class PageTests
         page.Search()
 
         Assert.Equal({billed}, page.GridPatients())
+        Assert.Equal("d'sou", page.Fields("txtPatientName"))
+        page.Search()
+        Assert.Equal({billed}, page.GridPatients())
     End Sub
 
     <Fact>
