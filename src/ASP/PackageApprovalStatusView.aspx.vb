@@ -454,9 +454,7 @@ Namespace ASP
             Dim target As System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
             Dim container As System.Web.UI.IDataItemContainer = CType(target.BindingContainer, System.Web.UI.IDataItemContainer)
             ' Me.Eval reads from the data item currently being bound, so it only works while the
-            ' grid is data-binding a row. Eval finds the field without regard to case, so "pt_no"
-            ' here and "PT_NO" in the bound column read the same field. If the row has no such
-            ' field, Eval throws.
+            ' grid is data-binding a row. If the row has no such field, Eval throws.
             target.Value = System.Convert.ToString(Me.Eval("indx"), System.Globalization.CultureInfo.CurrentCulture)
         End Sub
 
@@ -474,6 +472,8 @@ Namespace ASP
         Public Sub __DataBinding__control17(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim target As System.Web.UI.HtmlControls.HtmlInputHidden = CType(sender, System.Web.UI.HtmlControls.HtmlInputHidden)
             Dim container As System.Web.UI.IDataItemContainer = CType(target.BindingContainer, System.Web.UI.IDataItemContainer)
+            ' Eval finds the field without regard to case, so "pt_no" here and "PT_NO" in the
+            ' bound column read the same field.
             target.Value = System.Convert.ToString(Me.Eval("pt_no"), System.Globalization.CultureInfo.CurrentCulture)
         End Sub
 
@@ -994,9 +994,8 @@ Namespace ASP
         Public Sub __DataBind__control45(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim target As System.Web.UI.DataBoundLiteralControl = CType(sender, System.Web.UI.DataBoundLiteralControl)
             Dim item As System.Web.UI.WebControls.RepeaterItem = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
-            ' Convert.ToString formats a date value with the current culture. So InsDate, billdate
-            ' and ApprovedDate appear in the culture set at InitializeCulture, and DBNull shows as
-            ' an empty cell.
+            ' InsDate comes as dd/MM/yyyy text, as billdate and ApprovedDate do. Convert.ToString
+            ' shows DBNull as an empty cell.
             target.SetDataBoundString(0, System.Convert.ToString(item.DataItem("InsDate"), System.Globalization.CultureInfo.CurrentCulture))
             target.SetDataBoundString(1, System.Convert.ToString(item.DataItem("InsPriority"), System.Globalization.CultureInfo.CurrentCulture))
             ' "N" in APPROVALFILE means there is no file, so the clickable label is left empty
@@ -1307,8 +1306,7 @@ Namespace ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Sub __BuildControlTree(ByVal __ctrl As emr_packageapprovalstatusview_aspx)
             ' Culture is set before any control is built. Everything formatted later with
-            ' CurrentCulture, including the bound dates and row numbers, follows the culture
-            ' chosen here.
+            ' CurrentCulture, including the row numbers, follows the culture chosen here.
             Me.InitializeCulture()
             Dim form As System.Web.UI.HtmlControls.HtmlForm = __BuildControlform1()
             Dim parser As System.Web.UI.IParserAccessor = __ctrl
@@ -1372,7 +1370,7 @@ Namespace ASP
             ' The string resource pointer has to be set before the control tree is built. Every
             ' CreateResourceBasedLiteralControl and WriteUTF8ResourceString call reads its markup
             ' as an offset and length into that one shared resource. The slices run back to back
-            ' in document order: 0 + 642 = 642 is where the next slice starts, 642 + 372 = 1014,
+            ' in the resource: 0 + 642 = 642 is where the next slice starts, 642 + 372 = 1014,
             ' 1014 + 400 = 1414, and so on up to 21066 + 14109 = 35175. If any slice changes
             ' length, every offset after it moves with it.
             Me.SetStringResourcePointer(__stringResource, 0)
